@@ -29,9 +29,8 @@ Public Class MainWindow
         ZahnradInternal.GenerateInternalPoints()
         ZahnradPlanet.GeneratePoints()
         ' Sun teeth are rebuilt before GeneratePoints so the sun always matches the current ring
-        ' and planet counts. -zI gives the same result as the Abs(zI) used in the Leave handlers
-        ' only while the ring count is negative.
-        ZahnradSun.ZaehneZahl = -ZahnradInternal.ZaehneZahl - 2 * ZahnradPlanet.ZaehneZahl
+        ' and planet counts, with the same Abs(zI) as the Leave handlers.
+        ZahnradSun.ZaehneZahl = Abs(ZahnradInternal.ZaehneZahl) - 2 * ZahnradPlanet.ZaehneZahl
         ZahnradSun.GeneratePoints()
 
         Dim Center(1) As Integer
