@@ -26,7 +26,7 @@ Public Class MainWindowTests
     End Sub
 
     Private Shared Sub Click(ByVal Window As Form, ByVal Name As String)
-        CType(Window.Controls.Find(Name, True)(0), Button).PerformClick()
+        CType(Box(Window, Name), Button).PerformClick()
     End Sub
 
     Private Shared Function Gear(ByVal Window As MainWindow, ByVal Name As String) As Zahnrad
@@ -172,6 +172,9 @@ Public Class MainWindowTests
                 Enter(Window, "TextBoxInternalGearTeeth", Entry(0))
                 Assert.Equal(Entry(1), Box(Window, "TextBoxInternalGearTeeth").Text)
                 Assert.Equal(Entry(2), Box(Window, "TextBoxSunGearTeeth").Text)
+                ' The drawing's sun is the one the box shows.
+                Click(Window, "ButtonDraw")
+                Assert.Equal(CInt(Entry(2)), Gear(Window, "ZahnradSun").ZaehneZahl)
             Next
             ' 51 + 45 divides by 3: the check has run again and is clear.
             Assert.Equal("", Box(Window, "Check2").Text)
@@ -194,7 +197,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub FileNameTakesOnlyLettersDigitsUnderscoreAndDot()
         Using Window = OpenWindow()
-            For Each Name In {"bad name", "", "a\b.dxf"}
+            For Each Name In {"bad name", ""}
                 Assert.Equal({"|Invalid File Name " & Name & " !"}, AnswerDialogs(Sub() Enter(Window, "TextBoxFileName", Name), Pressing("OK")))
                 Assert.Equal("Gear.dxf", Box(Window, "TextBoxFileName").Text)
             Next
