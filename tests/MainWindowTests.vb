@@ -118,17 +118,22 @@ Public Class MainWindowTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ModuleIsClampedAndTakenByAllThreeGears()
+    ' Enters each entry into the box; the box then shows Shown(k) and all three gears hold it as Member.
+    Private Shared Sub AssertTakenByAllThreeGears(ByVal Name As String, ByVal Member As Func(Of Zahnrad, Double), ByVal Entries As String(), ByVal Shown As String())
         Using Window = OpenWindow()
-            For Each Entry In {({"0", "0.01"}), ({"500", "100.0"}), ({"abc", "1.0"}), ({"2.5", "2.5"})}
-                Enter(Window, "TextBoxModule", Entry(0))
-                Assert.Equal(Entry(1), Box(Window, "TextBoxModule").Text)
-                For Each Name In {"ZahnradInternal", "ZahnradPlanet", "ZahnradSun"}
-                    Assert.Equal(CDbl(Entry(1)), Gear(Window, Name).Modul)
+            For k = 0 To Entries.Length - 1
+                Enter(Window, Name, Entries(k))
+                Assert.Equal(Shown(k), Box(Window, Name).Text)
+                For Each Field In {"ZahnradInternal", "ZahnradPlanet", "ZahnradSun"}
+                    Assert.Equal(CDbl(Shown(k)), Member(Gear(Window, Field)))
                 Next
             Next
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ModuleIsClampedAndTakenByAllThreeGears()
+        AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "500", "abc", "2.5"}, {"0.01", "100.0", "1.0", "2.5"})
     End Sub
 
     <Fact>
@@ -153,45 +158,34 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SegmentsPerFlankAreClampedOnAllThreeGears()
+        AssertTakenByAllThreeGears("TextBoxGearPoints", Function(g) g.nPunkte, {"0", "500", "abc", "7"}, {"1", "100", "100", "7"})
+    End Sub
+
+    ' With three planets, enters each entry into the box; the box then shows Shown(k), and the sun's box and
+    ' the drawn sun show Sun(k) teeth. The last entry clears the check against the sun that the first set.
+    Private Shared Sub AssertTeethAndSun(ByVal Name As String, ByVal Entries As String(), ByVal Shown As String(), ByVal Sun As String())
         Using Window = OpenWindow()
-            For Each Entry In {({"0", "1"}), ({"500", "100"}), ({"abc", "100"}), ({"7", "7"})}
-                Enter(Window, "TextBoxGearPoints", Entry(0))
-                Assert.Equal(Entry(1), Box(Window, "TextBoxGearPoints").Text)
-                For Each Name In {"ZahnradInternal", "ZahnradPlanet", "ZahnradSun"}
-                    Assert.Equal(CInt(Entry(1)), Gear(Window, Name).nPunkte)
-                Next
+            Enter(Window, "TextBoxNumberPlanets", "3")
+            Assert.Equal("Planets interfere with sun gear!", Box(Window, "Check2").Text)
+            For k = 0 To Entries.Length - 1
+                Enter(Window, Name, Entries(k))
+                Assert.Equal(Shown(k), Box(Window, Name).Text)
+                Assert.Equal(Sun(k), Box(Window, "TextBoxSunGearTeeth").Text)
+                Click(Window, "ButtonDraw")
+                Assert.Equal(CInt(Sun(k)), Gear(Window, "ZahnradSun").ZaehneZahl)
             Next
+            Assert.Equal("", Box(Window, "Check2").Text)
         End Using
     End Sub
 
     <Fact>
     Public Sub InternalGearTeethAreClampedAndTheSunFollows()
-        Using Window = OpenWindow()
-            Enter(Window, "TextBoxNumberPlanets", "3")
-            For Each Entry In {({"-300", "-200", "194"}), ({"-5", "-10", "4"}), ({"abc", "10", "4"}), ({"-51", "-51", "45"})}
-                Enter(Window, "TextBoxInternalGearTeeth", Entry(0))
-                Assert.Equal(Entry(1), Box(Window, "TextBoxInternalGearTeeth").Text)
-                Assert.Equal(Entry(2), Box(Window, "TextBoxSunGearTeeth").Text)
-                ' The drawing's sun is the one the box shows.
-                Click(Window, "ButtonDraw")
-                Assert.Equal(CInt(Entry(2)), Gear(Window, "ZahnradSun").ZaehneZahl)
-            Next
-            ' 51 + 45 divides by 3: the check has run again and is clear.
-            Assert.Equal("", Box(Window, "Check2").Text)
-        End Using
+        AssertTeethAndSun("TextBoxInternalGearTeeth", {"-300", "-5", "abc", "-51"}, {"-200", "-10", "10", "-51"}, {"194", "4", "4", "45"})
     End Sub
 
     <Fact>
     Public Sub PlanetGearTeethAreClampedAndTheSunFollows()
-        Using Window = OpenWindow()
-            Enter(Window, "TextBoxNumberPlanets", "3")
-            For Each Entry In {({"50", "23", "4"}), ({"1", "3", "44"}), ({"abc", "3", "44"}), ({"5", "5", "40"})}
-                Enter(Window, "TextBoxPlanetGearTeeth", Entry(0))
-                Assert.Equal(Entry(1), Box(Window, "TextBoxPlanetGearTeeth").Text)
-                Assert.Equal(Entry(2), Box(Window, "TextBoxSunGearTeeth").Text)
-            Next
-            Assert.Equal("", Box(Window, "Check2").Text)
-        End Using
+        AssertTeethAndSun("TextBoxPlanetGearTeeth", {"50", "1", "abc", "5"}, {"23", "3", "3", "5"}, {"4", "44", "44", "40"})
     End Sub
 
     <Fact>
