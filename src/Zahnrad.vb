@@ -58,7 +58,7 @@ Public Class Zahnrad
             Zeile = 2 * (nPunkte + 1) * k
             For i = 0 To nPunkte
                 Radius = RadiusInnen + (RadiusAussen - RadiusInnen) * i / nPunkte
-                AlphaR = Acos(Min(1, GrundkreisRadius / Radius))
+                AlphaR = If(Radius < GrundkreisRadius, 0, Acos(GrundkreisRadius / Radius))
                 HalbWinkel = PI / (2 * z) + Tan(Eingriffswinkel) - Eingriffswinkel - (Tan(AlphaR) - AlphaR)
                 Punkte(Zeile + i, 0) = Radius * Sin(MittenWinkel - HalbWinkel)
                 Punkte(Zeile + i, 1) = Radius * Cos(MittenWinkel - HalbWinkel)
