@@ -198,8 +198,9 @@ Public Class MainWindow
                 ZahnradInternal.ZaehneZahl = 10
                 TextBoxInternalGearTeeth.Text = "10"
             End If
-            If ZahnradPlanet.ZaehneZahl > Abs(ZahnradInternal.ZaehneZahl + 6) Then
-                ZahnradPlanet.ZaehneZahl = Abs(ZahnradInternal.ZaehneZahl) - 6
+            ' The planet keeps the bound of its own handler, so the sun keeps four teeth or more.
+            If ZahnradPlanet.ZaehneZahl > (Abs(ZahnradInternal.ZaehneZahl) / 2 - 2) Then
+                ZahnradPlanet.ZaehneZahl = Abs(ZahnradInternal.ZaehneZahl / 2) - 2
                 TextBoxPlanetGearTeeth.Text = CStr(ZahnradPlanet.ZaehneZahl)
             End If
             ZahnradSun.ZaehneZahl = Abs(ZahnradInternal.ZaehneZahl) - 2 * ZahnradPlanet.ZaehneZahl

@@ -181,6 +181,12 @@ Public Class MainWindowTests
     <Fact>
     Public Sub InternalGearTeethAreClampedAndTheSunFollows()
         AssertTeethAndSun("TextBoxInternalGearTeeth", {"-300", "-5", "abc", "-51"}, {"-200", "-10", "10", "-51"}, {"194", "4", "4", "45"})
+        ' A planet too large for a smaller ring is cut down to |ring|/2 - 2.
+        Using Window = OpenWindow()
+            Enter(Window, "TextBoxPlanetGearTeeth", "23")
+            Enter(Window, "TextBoxInternalGearTeeth", "-20")
+            Assert.Equal({"8", "4"}, {Box(Window, "TextBoxPlanetGearTeeth").Text, Box(Window, "TextBoxSunGearTeeth").Text})
+        End Using
     End Sub
 
     <Fact>
