@@ -198,7 +198,7 @@ Public Class MainWindow
                 ZahnradInternal.ZaehneZahl = 10
                 TextBoxInternalGearTeeth.Text = "10"
             End If
-            ' The planet keeps the bound of its own handler, so the sun keeps four teeth or more.
+            ' The planet is cut to the bound of its own handler, |zI|/2 - 2, so the sun keeps its teeth.
             If ZahnradPlanet.ZaehneZahl > (Abs(ZahnradInternal.ZaehneZahl) / 2 - 2) Then
                 ZahnradPlanet.ZaehneZahl = Abs(ZahnradInternal.ZaehneZahl / 2) - 2
                 TextBoxPlanetGearTeeth.Text = CStr(ZahnradPlanet.ZaehneZahl)
