@@ -50,23 +50,26 @@ Public Class Zahnrad
         Dim z As Integer = Abs(ZaehneZahl)
         Dim Eingriffswinkel As Double = 20 * PI / 180
         Dim GrundkreisRadius As Double = 0.5 * TeilkreisDurchmesser * Cos(Eingriffswinkel)
+        ' HalbWinkel on the base circle, where inv(alpha_r) is 0.
+        Dim HalbWinkelGrundkreis As Double = PI / (2 * z) + Tan(Eingriffswinkel) - Eingriffswinkel
+        Dim ZeilenProZahn As Integer = 2 * (nPunkte + 1)
         Dim Radius, AlphaR, HalbWinkel, MittenWinkel As Double
         Dim i, k, Zeile As Integer
-        ReDim Punkte(2 * (nPunkte + 1) * z, 1)
+        ReDim Punkte(ZeilenProZahn * z, 1)
         For k = 0 To z - 1
             MittenWinkel = 2 * PI * k / z
-            Zeile = 2 * (nPunkte + 1) * k
+            Zeile = ZeilenProZahn * k
             For i = 0 To nPunkte
                 Radius = RadiusInnen + (RadiusAussen - RadiusInnen) * i / nPunkte
                 AlphaR = If(Radius < GrundkreisRadius, 0, Acos(GrundkreisRadius / Radius))
-                HalbWinkel = PI / (2 * z) + Tan(Eingriffswinkel) - Eingriffswinkel - (Tan(AlphaR) - AlphaR)
+                HalbWinkel = HalbWinkelGrundkreis - (Tan(AlphaR) - AlphaR)
                 Punkte(Zeile + i, 0) = Radius * Sin(MittenWinkel - HalbWinkel)
                 Punkte(Zeile + i, 1) = Radius * Cos(MittenWinkel - HalbWinkel)
-                Punkte(Zeile + 2 * nPunkte + 1 - i, 0) = Radius * Sin(MittenWinkel + HalbWinkel)
-                Punkte(Zeile + 2 * nPunkte + 1 - i, 1) = Radius * Cos(MittenWinkel + HalbWinkel)
+                Punkte(Zeile + ZeilenProZahn - 1 - i, 0) = Radius * Sin(MittenWinkel + HalbWinkel)
+                Punkte(Zeile + ZeilenProZahn - 1 - i, 1) = Radius * Cos(MittenWinkel + HalbWinkel)
             Next
         Next
-        Punkte(2 * (nPunkte + 1) * z, 0) = Punkte(0, 0)
-        Punkte(2 * (nPunkte + 1) * z, 1) = Punkte(0, 1)
+        Punkte(ZeilenProZahn * z, 0) = Punkte(0, 0)
+        Punkte(ZeilenProZahn * z, 1) = Punkte(0, 1)
     End Sub
 End Class
