@@ -20,7 +20,7 @@ Public Class MainWindow
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDraw.Click
-        ' Refresh raises Paint, which is the only place gear points are regenerated.
+        ' Refresh raises Paint, which regenerates the gear points before drawing them.
         Refresh()
     End Sub
 
@@ -306,7 +306,7 @@ Public Class MainWindow
         If Not IsNothing(ZahnradInternal) Then
             If IsNumeric(TextBoxGearPoints.Text) Then
                 ' Flank resolution is clamped to 1..100 on all three gears; new point counts take
-                ' effect at the next paint.
+                ' effect at the next paint or save.
                 If CDbl(TextBoxGearPoints.Text) < 1 Then
                     ZahnradInternal.nPunkte = 1
                     ZahnradPlanet.nPunkte = 1
@@ -423,8 +423,11 @@ Public Class MainWindow
         sw.WriteLine("1")
         sw.WriteLine("0")
 
-        ' Precondition: Punkte must come from the last paint with the current nPunkte and tooth
-        ' count. These loops trust that bound and do not regenerate any points.
+        ' Points are generated from the current nPunkte and tooth counts, so the file holds what
+        ' Recalculate draws even when it was not pressed after an entry.
+        ZahnradInternal.GenerateInternalPoints()
+        ZahnradPlanet.GeneratePoints()
+        ZahnradSun.GeneratePoints()
         For i = 0 To 2 * (ZahnradInternal.nPunkte + 1) * Abs(ZahnradInternal.ZaehneZahl)
             sw.WriteLine("VERTEX")
             sw.WriteLine("10")

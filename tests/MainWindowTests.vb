@@ -290,6 +290,16 @@ Public Class MainWindowTests
             Assert.Equal("kept", File.ReadAllText(DxfFile))
             Assert.Equal(2, AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK")).Count)
             Assert.Equal(Lines, File.ReadAllLines(DxfFile))
+
+            ' A planet count entered and saved without Recalculate (and with no dialog before the
+            ' writing) gives the file saved after it.
+            File.Delete(DxfFile)
+            Enter(Window, "TextBoxPlanetGearTeeth", "5")
+            AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"))
+            Dim Unpainted = File.ReadAllLines(DxfFile)
+            Click(Window, "ButtonDraw")
+            AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK"))
+            Assert.Equal(File.ReadAllLines(DxfFile), Unpainted)
         End Using
         Directory.Delete(Folder, True)
     End Sub
