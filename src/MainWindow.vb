@@ -406,7 +406,7 @@ Public Class MainWindow
         sw.WriteLine("20")
         sw.WriteLine("0")
         sw.WriteLine("40")
-        sw.WriteLine(ZahnradInternal.Modul)
+        sw.WriteLine(ZahnradInternal.Modul.ToString(Globalization.CultureInfo.InvariantCulture))
 
         sw.WriteLine("0")
         sw.WriteLine("CIRCLE")
@@ -415,7 +415,7 @@ Public Class MainWindow
         sw.WriteLine("20")
         sw.WriteLine("0")
         sw.WriteLine("40")
-        sw.WriteLine(0.5 * ZahnradInternal.KopfkreisDurchmesser + 3 * ZahnradInternal.Modul)
+        sw.WriteLine((0.5 * ZahnradInternal.KopfkreisDurchmesser + 3 * ZahnradInternal.Modul).ToString(Globalization.CultureInfo.InvariantCulture))
 
         sw.WriteLine("0")
         sw.WriteLine("POLYLINE")
@@ -431,9 +431,9 @@ Public Class MainWindow
         For i = 0 To 2 * (ZahnradInternal.nPunkte + 1) * Abs(ZahnradInternal.ZaehneZahl)
             sw.WriteLine("VERTEX")
             sw.WriteLine("10")
-            sw.WriteLine(ZahnradInternal.Punkte(i, 0))
+            sw.WriteLine(ZahnradInternal.Punkte(i, 0).ToString(Globalization.CultureInfo.InvariantCulture))
             sw.WriteLine("20")
-            sw.WriteLine(ZahnradInternal.Punkte(i, 1))
+            sw.WriteLine(ZahnradInternal.Punkte(i, 1).ToString(Globalization.CultureInfo.InvariantCulture))
             ' Each vertex ends with the 0 code of whatever follows, so SEQEND needs no 0 of its
             ' own.
             sw.WriteLine("0")
@@ -460,9 +460,9 @@ Public Class MainWindow
             YPos1 = -SinAlpha * ZahnradSun.Punkte(i, 0) + CosAlpha * ZahnradSun.Punkte(i, 1)
             sw.WriteLine("VERTEX")
             sw.WriteLine("10")
-            sw.WriteLine(XPos1)
+            sw.WriteLine(XPos1.ToString(Globalization.CultureInfo.InvariantCulture))
             sw.WriteLine("20")
-            sw.WriteLine(YPos1)
+            sw.WriteLine(YPos1.ToString(Globalization.CultureInfo.InvariantCulture))
             sw.WriteLine("0")
         Next
 
@@ -489,9 +489,9 @@ Public Class MainWindow
                 YPos1 = MidRadius * CosAlpha + (-SinBeta * ZahnradPlanet.Punkte(i, 0) + CosBeta * ZahnradPlanet.Punkte(i, 1))
                 sw.WriteLine("VERTEX")
                 sw.WriteLine("10")
-                sw.WriteLine(XPos1)
+                sw.WriteLine(XPos1.ToString(Globalization.CultureInfo.InvariantCulture))
                 sw.WriteLine("20")
-                sw.WriteLine(YPos1)
+                sw.WriteLine(YPos1.ToString(Globalization.CultureInfo.InvariantCulture))
                 sw.WriteLine("0")
             Next
             sw.WriteLine("SEQEND")
@@ -499,11 +499,11 @@ Public Class MainWindow
             sw.WriteLine("0")
             sw.WriteLine("CIRCLE")
             sw.WriteLine("10")
-            sw.WriteLine(MidRadius * SinAlpha)
+            sw.WriteLine((MidRadius * SinAlpha).ToString(Globalization.CultureInfo.InvariantCulture))
             sw.WriteLine("20")
-            sw.WriteLine(MidRadius * CosAlpha)
+            sw.WriteLine((MidRadius * CosAlpha).ToString(Globalization.CultureInfo.InvariantCulture))
             sw.WriteLine("40")
-            sw.WriteLine(ZahnradInternal.Modul)
+            sw.WriteLine(ZahnradInternal.Modul.ToString(Globalization.CultureInfo.InvariantCulture))
 
         Next
 

@@ -291,6 +291,13 @@ Public Class MainWindowTests
             Assert.Equal(2, AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK")).Count)
             Assert.Equal(Lines, File.ReadAllLines(DxfFile))
 
+            ' A decimal-comma locale writes the same file.
+            Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK"))
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            Assert.Equal(Lines, File.ReadAllLines(DxfFile))
+
             ' A planet count entered and saved without Recalculate (and with no dialog before the
             ' writing) gives the file saved after it.
             File.Delete(DxfFile)
