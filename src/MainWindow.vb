@@ -105,6 +105,7 @@ Public Class MainWindow
         Next
 
         e.Graphics.DrawPolygon(pen1, Points)
+        pen1.Dispose()
     End Sub
 
     Private Sub DrawAxis(ByVal e As PaintEventArgs, ByVal CenterGear() As Integer, ByVal Radius As Double, ByVal Alpha As Double, ByVal Zoom As Double)
@@ -117,6 +118,7 @@ Public Class MainWindow
         ' A red cross 20 pixels wide, independent of Zoom.
         e.Graphics.DrawLine(pen1, CenterAxis(0) - 10, CenterAxis(1), CenterAxis(0) + 10, CenterAxis(1))
         e.Graphics.DrawLine(pen1, CenterAxis(0), CenterAxis(1) - 10, CenterAxis(0), CenterAxis(1) + 10)
+        pen1.Dispose()
     End Sub
 
     ''' <summary>
@@ -131,6 +133,7 @@ Public Class MainWindow
         Height = 2 * Zoom * Radius
         Width = 2 * Zoom * Radius
         e.Graphics.DrawEllipse(pen1, TopLeftX, TopLeftY, Height, Width)
+        pen1.Dispose()
     End Sub
 
     Private Sub DrawZahnstange(ByVal e As PaintEventArgs, ByVal Zahnr As Zahnrad, ByVal CenterGear() As Integer, ByVal Zoom As Double)
@@ -177,6 +180,7 @@ Public Class MainWindow
         Points(10).Y = CenterGear(1) - AreaHalfTroughWidth
 
         e.Graphics.DrawPolygon(pen1, Points)
+        pen1.Dispose()
     End Sub
 
     Private Sub TextBoxInternalGearTeeth_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxInternalGearTeeth.Leave
