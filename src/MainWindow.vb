@@ -280,17 +280,18 @@ Public Class MainWindow
         If Not IsNothing(ZahnradInternal) Then
             If IsNumeric(TextBoxModule.Text) Then
                 ' Ring, planet and sun always share one module. The checks need no rerun here
-                ' because the module cancels out of both.
+                ' because the module cancels out of both. A clamped module is shown in the locale's
+                ' number format, as CDbl reads it back when the box is left again.
                 If CDbl(TextBoxModule.Text) <= 0 Then
                     ZahnradInternal.Modul = 0.01
                     ZahnradPlanet.Modul = 0.01
                     ZahnradSun.Modul = 0.01
-                    TextBoxModule.Text = "0.01"
+                    TextBoxModule.Text = Format(0.01, "0.00")
                 ElseIf CDbl(TextBoxModule.Text) > 100 Then
                     ZahnradInternal.Modul = 100
                     ZahnradPlanet.Modul = 100
                     ZahnradSun.Modul = 100
-                    TextBoxModule.Text = "100.0"
+                    TextBoxModule.Text = Format(100, "0.0")
                 Else
                     ZahnradInternal.Modul = CDbl(TextBoxModule.Text)
                     ZahnradPlanet.Modul = CDbl(TextBoxModule.Text)
@@ -300,7 +301,7 @@ Public Class MainWindow
                 ZahnradInternal.Modul = 1
                 ZahnradPlanet.Modul = 1
                 ZahnradSun.Modul = 1
-                TextBoxModule.Text = "1.0"
+                TextBoxModule.Text = Format(1, "0.0")
             End If
         End If
     End Sub

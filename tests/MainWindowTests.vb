@@ -134,6 +134,14 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ModuleIsClampedAndTakenByAllThreeGears()
         AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "500", "abc", "2.5"}, {"0.01", "100.0", "1.0", "2.5"})
+        ' Under a decimal-comma locale a clamped module is shown so that leaving the box again keeps it.
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "0,01", "abc", "1,0"}, {"0,01", "0,01", "1,0", "1,0"})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     <Fact>
