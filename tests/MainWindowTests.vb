@@ -118,6 +118,17 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' Runs Action under the German locale, which writes numbers with a decimal comma.
+    Private Shared Sub UnderDecimalComma(ByVal Action As Action)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
     ' Enters each entry into the box; the box then shows Shown(k) and all three gears hold it as Member.
     Private Shared Sub AssertTakenByAllThreeGears(ByVal Name As String, ByVal Member As Func(Of Zahnrad, Double), ByVal Entries As String(), ByVal Shown As String())
         Using Window = OpenWindow()
@@ -135,13 +146,7 @@ Public Class MainWindowTests
     Public Sub ModuleIsClampedAndTakenByAllThreeGears()
         AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "500", "abc", "2.5"}, {"0.01", "100.0", "1.0", "2.5"})
         ' Under a decimal-comma locale a clamped module is shown so that leaving the box again keeps it.
-        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "0,01", "abc", "1,0"}, {"0,01", "0,01", "1,0", "1,0"})
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Culture
-        End Try
+        UnderDecimalComma(Sub() AssertTakenByAllThreeGears("TextBoxModule", Function(g) g.Modul, {"0", "0,01", "abc", "1,0"}, {"0,01", "0,01", "1,0", "1,0"}))
     End Sub
 
     <Fact>
@@ -300,10 +305,7 @@ Public Class MainWindowTests
             Assert.Equal(Lines, File.ReadAllLines(DxfFile))
 
             ' A decimal-comma locale writes the same file.
-            Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK"))
-            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            UnderDecimalComma(Sub() AnswerDialogs(Sub() Click(Window, "ButtonSaveDXF"), Pressing("OK"), Pressing("OK")))
             Assert.Equal(Lines, File.ReadAllLines(DxfFile))
 
             ' A planet count entered and saved without Recalculate (and with no dialog before the
