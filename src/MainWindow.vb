@@ -10,7 +10,7 @@ Public Class MainWindow
     Dim FileName As String
     Dim DirectoryName As String
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainWindow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Flank resolution starts at 100 here regardless of TextBoxGearPoints. Sun teeth derive as
         ' -zI − 2·zP, which gives 50 − 6 = 44 with the defaults.
         ZahnradInternal = New Zahnrad(CDbl(TextBoxModule.Text), CDbl(TextBoxInternalGearTeeth.Text), 100)
@@ -19,7 +19,7 @@ Public Class MainWindow
         nPlaneten = 1
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDraw.Click
+    Private Sub ButtonDraw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDraw.Click
         ' Refresh raises Paint, which regenerates the gear points before drawing them.
         Refresh()
     End Sub
