@@ -377,8 +377,8 @@ Public Class MainWindow
             .SelectedPath = "c:\"
             .Description = "Select the destination directory"
             If (.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-                FileName = .SelectedPath
-                TextBoxDirectory.Text = FileName
+                DirectoryName = .SelectedPath
+                TextBoxDirectory.Text = DirectoryName
 
             End If
         End With
