@@ -342,15 +342,12 @@ Public Class MainWindow
     End Sub
 
     Private Sub ButtonSaveDXF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSaveDXF.Click
-        Dim i As Integer
         Dim FullPath As String
         FileName = TextBoxFileName.Text
         DirectoryName = TextBoxDirectory.Text
         ' Both fields are re-read from the boxes here, so WriteDXF3 writes to what the boxes show,
         ' whatever ButtonDirectory_Click stored.
         FullPath = DirectoryName & "\" & FileName
-        For i = 0 To Len(FileName)
-        Next
         ' Dir returns an empty string when nothing matches the path, which skips the overwrite
         ' prompt.
         If Dir(FullPath) <> "" Then
@@ -563,14 +560,13 @@ Public Class MainWindow
             TextBoxFileName.Text = "Gear.dxf"
             Exit Sub
         End If
-        Dim TempString, TestChar As String
+        Dim TestChar As String
         Dim TestCode As Integer
 
         ' Only ASCII letters, digits, '_' and '.' are accepted. Anything else, including spaces
         ' and path separators, resets the name to Gear.dxf. The extension is not checked.
         For j = 0 To TextBoxFileName.TextLength - 1
-            TempString = TextBoxFileName.Text()
-            TestChar = TempString(j)
+            TestChar = TextBoxFileName.Text(j)
             TestCode = Asc(TestChar)
             Select Case True
                 Case TestChar = "_"
